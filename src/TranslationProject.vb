@@ -490,7 +490,7 @@ Public Class TranslationProject
             Case 1 : tmp1 = "en"
             Case 2 : tmp1 = "ru"
         End Select
-        tmp = PPath & tmp & "-" & tmp1 & "\"
+        tmp = PPath & tmp & "-" & tmp1 & IO.Path.DirectorySeparatorChar
         Dim dc As New System.IO.DirectoryInfo(tmp)
         If dc.Exists = False Then dc.Create()
 
@@ -599,12 +599,12 @@ Public Class TranslationProject
         ' matching SaveProject's layout: "C:\work\ch-en\app.trs" gives "C:\work\". With fewer than
         ' two backslashes it becomes empty.
         For i = path.Length - 1 To 0 Step -1
-            If path.Chars(i) = "\" Then Exit For
+            If path.Chars(i) = IO.Path.DirectorySeparatorChar Then Exit For
         Next
         Dim d As Integer
         d = i - 1
         While d >= 0
-            If path.Chars(d) = "\" Then Exit While
+            If path.Chars(d) = IO.Path.DirectorySeparatorChar Then Exit While
             d = d - 1
         End While
         Dim tmpRefer(), tmpByteStr() As Byte
@@ -796,7 +796,7 @@ Public Class TranslationProject
             Case 1 : pl2 = "en"
             Case 2 : pl2 = "ru"
         End Select
-        tmp = PPath & pl & "-" & pl2 & "\"
+        tmp = PPath & pl & "-" & pl2 & IO.Path.DirectorySeparatorChar
         Dim dc As New System.IO.DirectoryInfo(tmp)
         If dc.Exists = False Then dc.Create()
 
@@ -1187,7 +1187,7 @@ Public Class TranslationProject
             Case 1 : tmp1 = "en"
             Case 2 : tmp1 = "ru"
         End Select
-        tmp = PPath & tmp & "-" & tmp1 & "\"
+        tmp = PPath & tmp & "-" & tmp1 & IO.Path.DirectorySeparatorChar
         Dim dc As New System.IO.DirectoryInfo(tmp)
         If dc.Exists = False Then dc.Create()
         Dim fl As New System.IO.FileInfo(tmp & PName & ".exe")
@@ -1207,12 +1207,12 @@ Public Class TranslationProject
     Public Function LoadTrans(ByVal path As String) As Boolean 'Загрузка пперевода из проекта
         Dim i, FileN As Integer
         For i = path.Length - 1 To 0 Step -1
-            If path.Chars(i) = "\" Then Exit For
+            If path.Chars(i) = IO.Path.DirectorySeparatorChar Then Exit For
         Next
         Dim d As Integer
         d = i - 1
         While d >= 0
-            If path.Chars(d) = "\" Then Exit While
+            If path.Chars(d) = IO.Path.DirectorySeparatorChar Then Exit While
             d = d - 1
         End While
         Dim tmpRefer(), tmpByteStr() As Byte

@@ -23,7 +23,7 @@ Public Class frmPrjNew
                 ' For "C:\a\b.exe", ammm1 = 4, so PFileName is "b.exe" and PPath is "C:\a\".
                 Dim ammm1 As Integer = frmMain.Project.PPath.Length - 1
                 While ammm1 >= 0
-                    If frmMain.Project.PPath(ammm1) = "\" Then
+                    If frmMain.Project.PPath(ammm1) = IO.Path.DirectorySeparatorChar Then
                         Exit While
                     End If
                     ammm1 -= 1
