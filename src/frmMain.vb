@@ -32,6 +32,7 @@ Public Class frmMain
         sTranString = ""
         sTmp = ""
         lstStr.Items.Clear()
+        lstStrTrans.Items.Clear()
 
         If lstAddr.Items.Count = 0 Then
             Exit Sub
@@ -48,8 +49,8 @@ Public Class frmMain
 
             ' Reads two bytes per character until a pair of zero bytes (sum 0) or a pair of 0xFF
             ' bytes (sum 510, reachable only as 255 + 255) ends the string.
-            Do While (Project.PAll(Addr) + Project.PAll(Addr + 1) <> 0) _
-            And (Project.PAll(Addr) + Project.PAll(Addr + 1) <> 510)
+            Do While (CInt(Project.PAll(Addr)) + Project.PAll(Addr + 1) <> 0) _
+            And (CInt(Project.PAll(Addr)) + Project.PAll(Addr + 1) <> 510)
                 b(0) = Project.PAll(Addr)
                 b(1) = Project.PAll(Addr + 1)
                 sTmp = Project.EncodingU.GetString(b)
@@ -114,7 +115,7 @@ Public Class frmMain
             txtStrTrans.Text = lstStrTrans.SelectedItem
             Call UpdateHexStrView(CurrentIndex)
             Call UpdateReferView(CurrentIndex)
-            lblStrCount.Text = (lstStr.Items.Count - 1).ToString
+            lblStrCount.Text = lstStr.Items.Count.ToString
 
             Dim TransCnt As Integer = 0
             Dim I As Integer = 0
@@ -189,7 +190,7 @@ Public Class frmMain
                 lstStr.Items.Add(Project.PStr(I))
                 lstStrTrans.Items.Add("")
             Next
-            lblStrCount.Text = (Project.PStr.Length - 1).ToString
+            lblStrCount.Text = Project.PStr.Length.ToString
 
             mnuitemLoadTrans.Enabled = True
             mnuitemCreateFile.Enabled = True
