@@ -656,6 +656,7 @@ Public Class TranslationProject
                 ' The stored offsets index into this executable, so any length other than OrigSize
                 ' ends the load.
                 If FL.Length <> OrigSize Then
+                    FileClose(FileN)
                     Return False
                 Else
                     FileGet(FileN, HeadSizePRefer)
@@ -698,6 +699,7 @@ Public Class TranslationProject
                     End If
                 End If
             Else
+                FileClose(FileN)
                 Return False
             End If
 
