@@ -2,7 +2,7 @@ Public Class frmMain
     Public Project As New TranslationProject
     ''' <summary>
     ''' Index of the selected string in the three lists and the row used in Project.PRefer. It is -1
-    ''' until a row is selected.
+    ''' while no row is selected.
     ''' </summary>
     Public CurrentIndex As Integer = -1
     Private Const SBS_HORZ As Integer = &H0
@@ -380,6 +380,7 @@ Public Class frmMain
         lstStr.Items.Clear()
         lstAddr.Items.Clear()
         lstStrTrans.Items.Clear()
+        CurrentIndex = -1
 
         lblStrCount.Text = "0"
         lblTransCount.Text = "0"
@@ -445,6 +446,7 @@ Public Class frmMain
                     lstStrTrans.Items.RemoveAt(CurrentIndex)
 
                     Call DeleteItem(CurrentIndex)
+                    CurrentIndex = -1
                 End If
 
             End If

@@ -166,6 +166,8 @@ Public Class JobTests
         Dim f = Scanned()
         f.lstStr.SelectedIndex = 0
         f.ClearAll()
+        ' A key in the translation box then has no row to write to.
+        Press(f.txtStrTrans, "OnKeyUp", Keys.A)
         Assert.Empty(f.lstStr.Items)
         Assert.Empty(f.lstAddr.Items)
         Assert.Empty(f.lstRefer.Items)
@@ -190,11 +192,16 @@ Public Class JobTests
     Public Sub DeletePointer_KeepsOtherRowsAndTheLastOneTakesItsString()
         Dim f = Scanned()
         f.lstStr.SelectedIndex = 0
+        f.txtStrTrans.Text = "Открыть"
+        Press(f.txtStrTrans, "OnKeyUp", Keys.A)
         Press(f.lstRefer, "OnKeyDown", Keys.Delete)
         Assert.Equal({"404"}, Items(f.lstRefer))
         Assert.Equal({&H404L, 0L, 0L, &H408L, 0L, 0L, &H410L, 0L, 0L}, f.Project.PRefer.Cast(Of Long).ToArray())
         Press(f.lstRefer, "OnKeyDown", Keys.Delete)
         Assert.Equal({"保存", "Ab中"}, Items(f.lstStr))
+        ' The translation box still holds the dropped string's text; a key must not move it on.
+        Press(f.txtStrTrans, "OnKeyUp", Keys.A)
+        Assert.Equal({"", ""}, Items(f.lstStrTrans))
         Assert.Equal({&H408L, 0L, 0L, &H410L, 0L, 0L}, f.Project.PRefer.Cast(Of Long).ToArray())
     End Sub
 
