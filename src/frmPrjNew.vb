@@ -16,7 +16,7 @@ Public Class frmPrjNew
         txtPrjNew.Text = "TestProject"
     End Sub
     Private Sub btnObzorNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnObzorNew.Click
-        If opnFileNew.ShowDialog <> DialogResult.None Then
+        If opnFileNew.ShowDialog = DialogResult.OK Then
             frmMain.Project.PPath = opnFileNew.FileName
             If frmMain.Project.PPath <> "" Then
                 ' Scans back for the last "\"; ammm1 ends at its index, or -1 if there is none.
@@ -39,7 +39,7 @@ Public Class frmPrjNew
                 ' PPath keeps its trailing "\", so appending PFileName rebuilds the full path.
                 frmMain.Project.PPath = str1
                 txtObzorNew.Text = frmMain.Project.PPath & frmMain.Project.PFileName
-                btnCreateNew.Enabled = True
+                btnCreateNew.Enabled = txtPrjNew.Text <> ""
             End If
         End If
     End Sub

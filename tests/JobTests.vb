@@ -79,6 +79,15 @@ Public Class JobTests
         f.Project.PPath = Dir & Path.DirectorySeparatorChar
         f.Project.PFileName = "app.exe"
         n.txtObzorNew.Text = Path.Combine(Dir, "app.exe")
+        ' Обзор again, and Cancel in the file dialog, keeps that file.
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               Application.OpenForms.Cast(Of Form).Last().Close()
+                           End Sub
+        t.Start()
+        n.btnObzorNew.PerformClick()
+        Assert.Equal(Dir & Path.DirectorySeparatorChar, f.Project.PPath)
         n.cmbLangNew2.SelectedIndex = 2
         n.txtPrjNew.Text = ""
         Assert.False(n.btnCreateNew.Enabled)
