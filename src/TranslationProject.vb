@@ -412,9 +412,9 @@ Public Class TranslationProject
         End If
 
         tmp = HexToDec(PFileAlign)
-        ' The last section's end in the file, rounded up to FileAlignment. Pointer 4400 plus raw
-        ' size 200 with alignment 200 (hex) stays at 4600.
-        NewPF = HexToDec(PSecLast(3)) + HexToDec(PSecLast(2))
+        ' The end of the file, rounded up to FileAlignment, so that data after the last section is
+        ' kept. A file of 4600 bytes with alignment 200 (hex) stays at 4600; one of 4610 gives 4800.
+        NewPF = OrigSize
         If NewPF Mod tmp > 0 Then
             NewPF = (NewPF \ tmp + 1) * tmp
         End If
@@ -1084,16 +1084,18 @@ Public Class TranslationProject
     End Function
 
     ''' <summary>
-    ''' Builds the translated executable. It copies PAll, appends the translations as UTF-16 at file
-    ''' offset OrigSize, redirects every stored pointer of a translated string there, and updates
-    ''' SizeOfImage and the new header's sizes. Item i of frmMain.lstStrTrans must belong to PRefer
-    ''' row i. An empty item leaves its pointers on the original text.
+    ''' Builds the translated executable. It copies PAll, appends the translations as UTF-16 at the
+    ''' new section's raw data pointer, at or after OrigSize, redirects every stored pointer of a
+    ''' translated string there, and updates SizeOfImage and the new header's sizes. Item i of
+    ''' frmMain.lstStrTrans must belong to PRefer row i. An empty item leaves its pointers on the
+    ''' original text.
     ''' </summary>
     Public Sub CreateFile() 'Формируем файл
         Dim sizestr, SizeNewStr, SummeForSecTo, SummeForFind, SummeForNewSecSize As Long
         Dim DirecN As String
         Dim fN, i, k, d, f As Integer
         Dim BufferTo(1) As Byte
+        Dim RawTo As Long = HexToDec(PSecTo(3))
 
         SizeNewStr = HexToDec(PFileAlign)
         SummeForFind = HexToDec(PSecAlign)
@@ -1127,9 +1129,9 @@ Public Class TranslationProject
         FN1 = DecToHex(SummeForNewSecSize + HexToDec(PImageSize))
         Dim newexe() As Byte
         newexe = PAll
-        ReDim Preserve newexe(OrigSize + SummeForSecTo - 1)
+        ReDim Preserve newexe(RawTo + SummeForSecTo - 1)
         For i = 0 To SummeForSecTo - 1 'добавляем пустые байты для открытия файла
-            newexe(OrigSize + i) = CByte(0)
+            newexe(RawTo + i) = CByte(0)
         Next
         Dim BufferStr() As Byte
         Dim AddrW, NewAddr As Integer
@@ -1138,10 +1140,9 @@ Public Class TranslationProject
         For i = 0 To frmMain.lstStrTrans.Items.Count - 1
             DirecN = frmMain.lstStrTrans.Items(i)
             If DirecN <> "" Then
-                ' The string goes to file offset OrigSize + AddrW, and ToOffset turns that into a
-                ' virtual address. This matches only while the new section's raw data pointer
-                ' equals OrigSize.
-                BufferStr = FormatHex(DecToHex(OrigSize + (AddrW) + HexToDec(ToOffset)), 4)
+                ' The string goes to file offset RawTo + AddrW, and ToOffset turns that into a
+                ' virtual address.
+                BufferStr = FormatHex(DecToHex(RawTo + (AddrW) + HexToDec(ToOffset)), 4)
                 For k = 0 To MaxCountRefer
                     Dim add As Long = PRefer(i, k)
                     If add > 0 Then
@@ -1152,8 +1153,8 @@ Public Class TranslationProject
                 Next
                 For f = 0 To DirecN.Length - 1
                     BufferTo = EncodingU.GetBytes(DirecN.Chars(f))
-                    newexe(AddrW + OrigSize) = BufferTo(0)
-                    newexe(AddrW + OrigSize + 1) = BufferTo(1)
+                    newexe(AddrW + RawTo) = BufferTo(0)
+                    newexe(AddrW + RawTo + 1) = BufferTo(1)
                     AddrW = AddrW + 2
                 Next
                 ' Skipping two bytes leaves the zero terminator, since the appended area is

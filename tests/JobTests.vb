@@ -30,8 +30,8 @@ Public Class JobTests
     End Function
 
     ''' <summary>What Создать in frmPrjNew does once Обзор has picked Dir/app.exe.</summary>
-    Private Function Opened(ByVal lang As Byte) As frmMain
-        PeImage.WriteExe(Dir, Strs, Refs)
+    Private Function Opened(ByVal lang As Byte, Optional ByVal overlay As Integer = 0) As frmMain
+        PeImage.WriteExe(Dir, Strs, Refs, overlay)
         Dim f = Main()
         f.Project.PPath = Dir & Path.DirectorySeparatorChar
         f.Project.PFileName = "app.exe"
@@ -43,8 +43,8 @@ Public Class JobTests
         Return f
     End Function
 
-    Private Function Scanned() As frmMain
-        Dim f = Opened(0)
+    Private Function Scanned(Optional ByVal overlay As Integer = 0) As frmMain
+        Dim f = Opened(0, overlay)
         f.mnuitemScan.PerformClick()
         Return f
     End Function
@@ -227,19 +227,22 @@ Public Class JobTests
         Assert.Equal({"", "", "Аб"}, t.PStrTrans)
     End Sub
 
-    <Fact>
-    Public Sub CreateFile_AddsTrsSectionAndTurnsThePointersOfTranslatedStrings()
-        Dim f = Scanned()
+    ''' <summary>Data after the last section stays, and the new section starts after it.</summary>
+    <Theory>
+    <InlineData(0, &H600)>
+    <InlineData(&H200, &H800)>
+    Public Sub CreateFile_AddsTrsSectionAndTurnsThePointersOfTranslatedStrings(ByVal overlay As Integer, ByVal raw As Integer)
+        Dim f = Scanned(overlay)
         f.lstStrTrans.Items(1) = "Сохранить"
         f.mnuitemCreateFile.PerformClick()
         Dim b = File.ReadAllBytes(Path.Combine(Dir, "ch-ru", "P.exe"))
-        Assert.Equal(&H800, b.Length)
+        Assert.Equal(raw + &H200, b.Length)
         Assert.Equal(3, BitConverter.ToInt16(b, &H86))
         Assert.Equal(&H4000, BitConverter.ToInt32(b, &HD0))
         Assert.Equal(".trs", Text.Encoding.ASCII.GetString(b, &H1C8, 4))
-        Assert.Equal({&H1000, &H3000, &H200, &H600}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToInt32(b, &H1D0 + 4 * i)))
+        Assert.Equal({&H1000, &H3000, &H200, raw}, Enumerable.Range(0, 4).Select(Function(i) BitConverter.ToInt32(b, &H1D0 + 4 * i)))
         Assert.Equal(&H403000, BitConverter.ToInt32(b, &H408))
-        Assert.Equal("Сохранить" & ChrW(0), Text.Encoding.Unicode.GetString(b, &H600, 20))
+        Assert.Equal("Сохранить" & ChrW(0), Text.Encoding.Unicode.GetString(b, raw, 20))
         Assert.Equal(PeImage.VA(PeImage.Slot(0)), BitConverter.ToInt32(b, &H404))
     End Sub
 

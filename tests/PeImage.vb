@@ -19,9 +19,10 @@ Friend Module PeImage
 
     ''' <summary>
     ''' Writes dir/app.exe. refs(i) dwords in .data, one after another from 400, point at strs(i).
+    ''' overlay bytes of data follow the last section.
     ''' </summary>
-    Friend Function WriteExe(ByVal dir As String, ByVal strs() As String, ByVal refs() As Integer) As String
-        Dim b(&H5FF) As Byte
+    Friend Function WriteExe(ByVal dir As String, ByVal strs() As String, ByVal refs() As Integer, Optional ByVal overlay As Integer = 0) As String
+        Dim b(&H5FF + overlay) As Byte
         b(0) = &H4D : b(1) = &H5A
         PutDword(b, &H3C, &H80)
         b(&H80) = &H50 : b(&H81) = &H45
