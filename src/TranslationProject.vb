@@ -392,7 +392,7 @@ Public Class TranslationProject
     ''' size stay zero here, and CreateFile fills them.
     ''' </summary>
     Private Sub AddNewSec() 'Добавляем задание для просмотра новой секции
-        Dim tmp, Addr, NewPI, NewPF As Long
+        Dim FileAlign, SecAlign, NewVirtAddr, NewRawPtr As Long
         Dim Countsec, i, Pozinfsec As Integer
         Dim Sec() As Byte
         Dim Buf() As Byte
@@ -403,20 +403,20 @@ Public Class TranslationProject
         Pozinfsec = Pozinfsec + (40 * Countsec)
         PNSecTo = Pozinfsec
 
-        Addr = HexToDec(PSecAlign)
+        SecAlign = HexToDec(PSecAlign)
         ' The last section's end in memory, rounded up to SectionAlignment. Virtual address 5000
         ' and size 1234 (hex) with alignment 1000 give 7000.
-        NewPI = HexToDec(PSecLast(1)) + HexToDec(PSecLast(0))
-        If NewPI Mod Addr > 0 Then
-            NewPI = (NewPI \ Addr + 1) * Addr
+        NewVirtAddr = HexToDec(PSecLast(1)) + HexToDec(PSecLast(0))
+        If NewVirtAddr Mod SecAlign > 0 Then
+            NewVirtAddr = (NewVirtAddr \ SecAlign + 1) * SecAlign
         End If
 
-        tmp = HexToDec(PFileAlign)
+        FileAlign = HexToDec(PFileAlign)
         ' The end of the file, rounded up to FileAlignment, so that data after the last section is
         ' kept. A file of 4600 bytes with alignment 200 (hex) stays at 4600; one of 4610 gives 4800.
-        NewPF = OrigSize
-        If NewPF Mod tmp > 0 Then
-            NewPF = (NewPF \ tmp + 1) * tmp
+        NewRawPtr = OrigSize
+        If NewRawPtr Mod FileAlign > 0 Then
+            NewRawPtr = (NewRawPtr \ FileAlign + 1) * FileAlign
         End If
 
         ' The first eight bytes are the name. GetPSecTo finds this header again by searching for
@@ -430,7 +430,7 @@ Public Class TranslationProject
             Sec(4 + i) = CByte(0)
         Next
 
-        Buf = FormatHex(DecToHex(NewPI), 4)
+        Buf = FormatHex(DecToHex(NewVirtAddr), 4)
         For i = 0 To Buf.Length - 1
             Sec(12 + i) = Buf(i)
         Next
@@ -439,7 +439,7 @@ Public Class TranslationProject
             Sec(16 + i) = CByte(0)
         Next
 
-        Buf = FormatHex(DecToHex(NewPF), 4)
+        Buf = FormatHex(DecToHex(NewRawPtr), 4)
         For i = 0 To Buf.Length - 1
             Sec(20 + i) = Buf(i)
         Next
@@ -1091,46 +1091,46 @@ Public Class TranslationProject
     ''' original text.
     ''' </summary>
     Public Sub CreateFile() 'Формируем файл
-        Dim sizestr, SizeNewStr, SummeForSecTo, SummeForFind, SummeForNewSecSize As Long
-        Dim DirecN As String
+        Dim TransSize, FileAlign, RawSize, SecAlign, VirtualSize As Long
+        Dim TransStr As String
         Dim fN, i, k, d, f As Integer
         Dim BufferTo(1) As Byte
         Dim RawTo As Long = HexToDec(PSecTo(3))
 
-        SizeNewStr = HexToDec(PFileAlign)
-        SummeForFind = HexToDec(PSecAlign)
-        sizestr = 0
+        FileAlign = HexToDec(PFileAlign)
+        SecAlign = HexToDec(PSecAlign)
+        TransSize = 0
 
         For i = 0 To frmMain.lstStrTrans.Items.Count - 1 'Общий размер перевода
-            DirecN = frmMain.lstStrTrans.Items(i)
-            If DirecN.Length > 0 Then
+            TransStr = frmMain.lstStrTrans.Items(i)
+            If TransStr.Length > 0 Then
                 ' Two bytes per character plus a two-byte zero terminator: three 10-character
                 ' translations take 66 bytes.
-                sizestr = sizestr + (DirecN.Length * 2)
-                sizestr = sizestr + 2
+                TransSize = TransSize + (TransStr.Length * 2)
+                TransSize = TransSize + 2
             End If
         Next
 
         ' The raw size is rounded up to FileAlignment and the virtual size to SectionAlignment.
         ' With alignments 200 and 1000 (hex), 66 bytes give 200 and 1000.
-        If sizestr Mod SizeNewStr <> 0 Then 'Проверяем кратность размера добавляемого перевода с Filealign
-            SummeForSecTo = ((sizestr \ SizeNewStr) + 1) * SizeNewStr
-        Else : SummeForSecTo = sizestr
+        If TransSize Mod FileAlign <> 0 Then 'Проверяем кратность размера добавляемого перевода с Filealign
+            RawSize = ((TransSize \ FileAlign) + 1) * FileAlign
+        Else : RawSize = TransSize
         End If
 
-        If sizestr Mod SummeForFind <> 0 Then
-            SummeForNewSecSize = (sizestr \ SummeForFind + 1) * SummeForFind
+        If TransSize Mod SecAlign <> 0 Then
+            VirtualSize = (TransSize \ SecAlign + 1) * SecAlign
         Else
-            SummeForNewSecSize = sizestr
+            VirtualSize = TransSize
         End If
 
-        Dim FN1 As String 'Увеличиваем общий размер образа
+        Dim NewImageSize As String 'Увеличиваем общий размер образа
         ' SizeOfImage grows by the new section's aligned virtual size.
-        FN1 = DecToHex(SummeForNewSecSize + HexToDec(PImageSize))
+        NewImageSize = DecToHex(VirtualSize + HexToDec(PImageSize))
         Dim newexe() As Byte
         newexe = PAll
-        ReDim Preserve newexe(RawTo + SummeForSecTo - 1)
-        For i = 0 To SummeForSecTo - 1 'добавляем пустые байты для открытия файла
+        ReDim Preserve newexe(RawTo + RawSize - 1)
+        For i = 0 To RawSize - 1 'добавляем пустые байты для открытия файла
             newexe(RawTo + i) = CByte(0)
         Next
         Dim BufferStr() As Byte
@@ -1138,8 +1138,8 @@ Public Class TranslationProject
         AddrW = 0
         ReDim BufferStr(3)
         For i = 0 To frmMain.lstStrTrans.Items.Count - 1
-            DirecN = frmMain.lstStrTrans.Items(i)
-            If DirecN <> "" Then
+            TransStr = frmMain.lstStrTrans.Items(i)
+            If TransStr <> "" Then
                 ' The string goes to file offset RawTo + AddrW, and ToOffset turns that into a
                 ' virtual address.
                 BufferStr = FormatHex(DecToHex(RawTo + (AddrW) + HexToDec(ToOffset)), 4)
@@ -1151,8 +1151,8 @@ Public Class TranslationProject
                         Next
                     End If
                 Next
-                For f = 0 To DirecN.Length - 1
-                    BufferTo = EncodingU.GetBytes(DirecN.Chars(f))
+                For f = 0 To TransStr.Length - 1
+                    BufferTo = EncodingU.GetBytes(TransStr.Chars(f))
                     newexe(AddrW + RawTo) = BufferTo(0)
                     newexe(AddrW + RawTo + 1) = BufferTo(1)
                     AddrW = AddrW + 2
@@ -1163,17 +1163,17 @@ Public Class TranslationProject
             End If
         Next
 
-        BufferStr = FormatHex(FN1, 4)
+        BufferStr = FormatHex(NewImageSize, 4)
         For i = 0 To BufferStr.Length - 1
             newexe(PNImageSize + i) = BufferStr(i)
         Next
-        BufferStr = FormatHex(DecToHex(SummeForNewSecSize), 4)
+        BufferStr = FormatHex(DecToHex(VirtualSize), 4)
         ' At PNSecTo, +8 is the virtual size and +16 the raw data size. AddNewSec left both zero.
         NewAddr = PNSecTo + 8
         For i = 0 To BufferStr.Length - 1
             newexe(NewAddr + i) = BufferStr(i)
         Next
-        BufferStr = FormatHex(DecToHex(SummeForSecTo), 4)
+        BufferStr = FormatHex(DecToHex(RawSize), 4)
         NewAddr = PNSecTo + 16
         For i = 0 To BufferStr.Length - 1
             newexe(NewAddr + i) = BufferStr(i)
