@@ -835,83 +835,83 @@ Public Class TranslationProject
     ''' </summary>
     Public Function ScanStr() As Boolean 'Поиск строк
         Dim PStrtmp(), PAddrtmp(), str As String
-        Dim DoubleByteStr, n, Count As Integer
+        Dim EndHighWord, n, Count As Integer
         Dim BufferFrom(1) As Byte
-        Dim sa, iFrom, iFromSize, Start As Long
+        Dim RawEndFrom, RawSizeFrom, RawFrom, CodeUnit As Long
 
         ScanStr = True
 
         n = 0
         Count = 0
 
-        iFromSize = HexToDec(PSecFrom(3))
-        iFrom = HexToDec(PSecFrom(2))
-        sa = iFromSize + iFrom
-        Dim srcstr() As Byte
-        srcstr = FormatHex(DecToHex(sa + HexToDec(PFromPl)), 4)
-        ' DoubleByteStr is the high word of the section's end virtual address. For end address
+        RawFrom = HexToDec(PSecFrom(3))
+        RawSizeFrom = HexToDec(PSecFrom(2))
+        RawEndFrom = RawFrom + RawSizeFrom
+        Dim EndBytes() As Byte
+        EndBytes = FormatHex(DecToHex(RawEndFrom + HexToDec(PFromPl)), 4)
+        ' EndHighWord is the high word of the section's end virtual address. For end address
         ' 452000 (hex) it is 45, that is 69. Any code unit from 1 to that value, other than CR or
         ' LF, ends the current candidate without keeping it.
-        DoubleByteStr = srcstr(2) + srcstr(3) * 256
+        EndHighWord = EndBytes(2) + EndBytes(3) * 256
 
         frmMain.ProgressBar1.Visible = True
         frmMain.lblProgress.Text = "Поиск строк"
         frmMain.Update()
-        Do While n <= iFrom  'поиск строк
-            Start = PAll(iFromSize + n) + PAll(iFromSize + n + 1) * 256
+        Do While n <= RawSizeFrom  'поиск строк
+            CodeUnit = PAll(RawFrom + n) + PAll(RawFrom + n + 1) * 256
             ' Skips zero, FFFF and control codes 1 to 15 except LF and CR. Any other code starts a
             ' candidate.
-            While (Start = 0) Or (Start = 65535) Or ((Start > 0) And (Start < 16) And (Start <> 10) And (Start <> 13))
+            While (CodeUnit = 0) Or (CodeUnit = 65535) Or ((CodeUnit > 0) And (CodeUnit < 16) And (CodeUnit <> 10) And (CodeUnit <> 13))
                 n = n + 2
-                Start = PAll(iFromSize + n) + PAll(iFromSize + n + 1) * 256
+                CodeUnit = PAll(RawFrom + n) + PAll(RawFrom + n + 1) * 256
             End While
-            If n > iFrom Then Exit Do
-            frmMain.ProgressBar1.Value = (((n) / (iFrom)) * 100)
+            If n > RawSizeFrom Then Exit Do
+            frmMain.ProgressBar1.Value = (((n) / (RawSizeFrom)) * 100)
             ReDim Preserve PAddrtmp(Count)
             ' This entry is provisional. A rejected candidate leaves Count unchanged, so the next
             ' start overwrites it, which keeps PAddrtmp and PStrtmp index-aligned. PAddrtmp can
             ' end with one extra entry.
-            PAddrtmp(Count) = DecToHex(n + iFromSize)
+            PAddrtmp(Count) = DecToHex(n + RawFrom)
             str = ""
             While True
-                BufferFrom(0) = PAll(iFromSize + n)
-                BufferFrom(1) = PAll(iFromSize + n + 1)
+                BufferFrom(0) = PAll(RawFrom + n)
+                BufferFrom(1) = PAll(RawFrom + n + 1)
                 str = str & CStr(EncodingU.GetChars(BufferFrom))
                 n = n + 2
-                Start = PAll(iFromSize + n) + PAll(iFromSize + n + 1) * 256
+                CodeUnit = PAll(RawFrom + n) + PAll(RawFrom + n + 1) * 256
                 ' A CR or LF followed by an offset that some dword points at ends the candidate
                 ' without keeping it. Scanning then resumes at that line break.
-                If ((Start = 10) Or (Start = 13)) AndAlso IsRefer(n + iFromSize + 2) Then Exit While
-                If (Start > 0) And (Start <= DoubleByteStr) And (Start <> 10) And (Start <> 13) Then Exit While
+                If ((CodeUnit = 10) Or (CodeUnit = 13)) AndAlso IsRefer(n + RawFrom + 2) Then Exit While
+                If (CodeUnit > 0) And (CodeUnit <= EndHighWord) And (CodeUnit <> 10) And (CodeUnit <> 13) Then Exit While
                 ' PLang 0 needs at least one Chinese character. PLang 1 needs a Latin one and
                 ' PLang 2 a Cyrillic one, and in both of these any Chinese character rejects the
                 ' candidate. In every case, a character outside the allowed classes rejects it.
-                If ((Start = 0) Or (Start = 65535)) Then
-                    Dim Cr As Boolean 'проверяем наличие китайских символов
-                    Cr = False
+                If ((CodeUnit = 0) Or (CodeUnit = 65535)) Then
+                    Dim HasLangChar As Boolean 'проверяем наличие китайских символов
+                    HasLangChar = False
                     Select Case PLang
                         Case 0
                             Dim y As Integer
                             For y = 0 To str.Length - 1
-                                If IsChina(str.Chars(y)) Then Cr = True
+                                If IsChina(str.Chars(y)) Then HasLangChar = True
                                 If IsSpec(str(y)) = False And IsChina(str.Chars(y)) = False And IsEng(str.Chars(y)) = False And IsRus(str.Chars(y)) = False And IsDigit(str.Chars(y)) = False And IsZnak(str.Chars(y)) = False And IsFix(str.Chars(y)) = False And IsDingbatZnak(str.Chars(y)) = False Then Exit While
                             Next
                         Case 1
                             Dim y As Integer
                             For y = 0 To str.Length - 1
-                                If IsEng(str.Chars(y)) Then Cr = True
-                                If IsChina(str.Chars(y)) Then Cr = False : Exit For
+                                If IsEng(str.Chars(y)) Then HasLangChar = True
+                                If IsChina(str.Chars(y)) Then HasLangChar = False : Exit For
                                 If IsSpec(str(y)) = False And IsEng(str.Chars(y)) = False And IsRus(str.Chars(y)) = False And IsDigit(str.Chars(y)) = False And IsZnak(str.Chars(y)) = False And IsFix(str.Chars(y)) = False And IsDingbatZnak(str.Chars(y)) = False Then Exit While
                             Next
                         Case 2
                             Dim y As Integer
                             For y = 0 To str.Length - 1
-                                If IsRus(str.Chars(y)) Then Cr = True
-                                If IsChina(str.Chars(y)) Then Cr = False : Exit For
+                                If IsRus(str.Chars(y)) Then HasLangChar = True
+                                If IsChina(str.Chars(y)) Then HasLangChar = False : Exit For
                                 If IsSpec(str(y)) = False And IsChina(str.Chars(y)) = False And IsEng(str.Chars(y)) = False And IsRus(str.Chars(y)) = False And IsDigit(str.Chars(y)) = False And IsZnak(str.Chars(y)) = False And IsFix(str.Chars(y)) = False And IsDingbatZnak(str.Chars(y)) = False Then Exit While
                             Next
                     End Select
-                    If Cr = False Then
+                    If HasLangChar = False Then
                         Exit While
                     End If
                     ReDim Preserve PStrtmp(Count)
@@ -966,12 +966,12 @@ Public Class TranslationProject
     Public Sub FillArrRefer() 'Заполняем массив указателей на те адрессы где могут быть ссылки
         Dim tmp As Long
         Dim Addr, AddAddr As Long
-        Dim sa, iFromSize, iFrom As Long
+        Dim RawEndFrom, RawFrom, RawSizeFrom As Long
 
-        iFromSize = HexToDec(PSecFrom(3)) 'rdata
+        RawFrom = HexToDec(PSecFrom(3)) 'rdata
 
-        iFrom = HexToDec(PSecFrom(2))
-        sa = iFromSize + iFrom
+        RawSizeFrom = HexToDec(PSecFrom(2))
+        RawEndFrom = RawFrom + RawSizeFrom
 
         Addr = 4
         AddAddr = 0
@@ -981,7 +981,7 @@ Public Class TranslationProject
             frmPrjNew.ProgressBar1.Value = (((Addr) / (PAll.Length - 1)) * 100)
             tmp = CLng(PAll(Addr - 4)) + CLng(PAll(Addr - 3)) * 256 + CLng(PAll(Addr - 2)) * 256 * 256 + CLng(PAll(Addr - 1)) * 256 * 256 * 256
             tmp = tmp - HexToDec(PFromPl)
-            If (tmp >= iFromSize) And (tmp <= sa) Then
+            If (tmp >= RawFrom) And (tmp <= RawEndFrom) Then
                 ReDim Preserve ArrRefer(AddAddr)
                 ArrRefer(AddAddr) = Addr - 4
                 AddAddr = AddAddr + 1
