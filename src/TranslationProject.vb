@@ -607,7 +607,7 @@ Public Class TranslationProject
             If path.Chars(d) = IO.Path.DirectorySeparatorChar Then Exit While
             d = d - 1
         End While
-        Dim tmpRefer(), tmpByteStr() As Byte
+        Dim tmpName(), tmpByteStr() As Byte
         Dim tmps, pl, pl2 As String
         Dim tmpverproject() As Byte
 
@@ -633,21 +633,21 @@ Public Class TranslationProject
 
         FileOpen(FileN, path, OpenMode.Binary, OpenAccess.Read)
         Try
-            Dim strl, HS1, CPR1, HeadSizeAddr, HeadSucc, CS, VerL As Short
+            Dim strl, FileNameLen, ReferCount, HeadSizeAddr, StrCount, CS, VerL As Short
             Dim HeadSizePRefer As Integer
 
             FileGet(FileN, OrigSize)
             FileGet(FileN, PCode)
             FileGet(FileN, PLang)
             FileGet(FileN, strl)
-            ReDim tmpRefer(strl - 1)
+            ReDim tmpName(strl - 1)
             For i = 0 To strl - 1
-                FileGet(FileN, tmpRefer(i))
+                FileGet(FileN, tmpName(i))
             Next
-            PName = EncodingA.GetString(tmpRefer)
-            FileGet(FileN, HS1)
-            ReDim tmpByteStr(HS1 - 1)
-            For i = 0 To HS1 - 1
+            PName = EncodingA.GetString(tmpName)
+            FileGet(FileN, FileNameLen)
+            ReDim tmpByteStr(FileNameLen - 1)
+            For i = 0 To FileNameLen - 1
                 FileGet(FileN, tmpByteStr(i))
             Next
             PFileName = EncodingA.GetString(tmpByteStr)
@@ -666,8 +666,8 @@ Public Class TranslationProject
 
                     ReDim PRefer(HeadSizePRefer - 1, MaxCountRefer)
                     For i = 0 To HeadSizePRefer - 1
-                        FileGet(FileN, CPR1)
-                        For d = 0 To CPR1 - 1
+                        FileGet(FileN, ReferCount)
+                        For d = 0 To ReferCount - 1
                             FileGet(FileN, PRefer(i, d))
                         Next
                     Next
@@ -685,10 +685,10 @@ Public Class TranslationProject
                         Next
                     End If
 
-                    FileGet(FileN, HeadSucc)
-                    If HeadSucc > 0 Then
-                        ReDim PStr(HeadSucc - 1)
-                        For i = 0 To HeadSucc - 1
+                    FileGet(FileN, StrCount)
+                    If StrCount > 0 Then
+                        ReDim PStr(StrCount - 1)
+                        For i = 0 To StrCount - 1
                             FileGet(FileN, CS)
                             ReDim tmpByteStr(CS * 2 - 1)
                             For d = 0 To (CS * 2 - 1)
@@ -705,10 +705,10 @@ Public Class TranslationProject
 
 
 
-            FileGet(FileN, HeadSucc)
-            If HeadSucc > 0 Then
-                ReDim PStrTrans(HeadSucc - 1)
-                For i = 0 To HeadSucc - 1
+            FileGet(FileN, StrCount)
+            If StrCount > 0 Then
+                ReDim PStrTrans(StrCount - 1)
+                For i = 0 To StrCount - 1
                     FileGet(FileN, CS)
                     ReDim tmpByteStr(CS * 2 - 1)
                     For d = 0 To (CS * 2 - 1)
@@ -1218,7 +1218,7 @@ Public Class TranslationProject
             If path.Chars(d) = IO.Path.DirectorySeparatorChar Then Exit While
             d = d - 1
         End While
-        Dim tmpRefer(), tmpByteStr() As Byte
+        Dim tmpName(), tmpByteStr() As Byte
         Dim tmps As String
         tmps = ""
         For i = 0 To d
@@ -1229,7 +1229,7 @@ Public Class TranslationProject
         FileN = FreeFile()
         FileOpen(FileN, path, OpenMode.Binary, OpenAccess.Read)
         Try
-            Dim strl, HS1, CPR1, HeadSizeAddr, HeadSucc, CS As Short
+            Dim strl, FileNameLen, ReferCount, HeadSizeAddr, StrCount, CS As Short
             Dim HeadSizePRefer As Integer
 
 
@@ -1239,14 +1239,14 @@ Public Class TranslationProject
 
 
             FileGet(FileN, strl)
-            ReDim tmpRefer(strl - 1)
+            ReDim tmpName(strl - 1)
             For i = 0 To strl - 1
-                FileGet(FileN, tmpRefer(i))
+                FileGet(FileN, tmpName(i))
             Next
-            PName = EncodingA.GetString(tmpRefer)
-            FileGet(FileN, HS1)
-            ReDim tmpByteStr(HS1 - 1)
-            For i = 0 To HS1 - 1
+            PName = EncodingA.GetString(tmpName)
+            FileGet(FileN, FileNameLen)
+            ReDim tmpByteStr(FileNameLen - 1)
+            For i = 0 To FileNameLen - 1
                 FileGet(FileN, tmpByteStr(i))
             Next
             PFileName = EncodingA.GetString(tmpByteStr)
@@ -1255,8 +1255,8 @@ Public Class TranslationProject
             MaxCountRefer = MaxCountRefer - 1
             ReDim PRefer(HeadSizePRefer - 1, MaxCountRefer)
             For i = 0 To HeadSizePRefer - 1
-                FileGet(FileN, CPR1)
-                For d = 0 To CPR1 - 1
+                FileGet(FileN, ReferCount)
+                For d = 0 To ReferCount - 1
                     FileGet(FileN, PRefer(i, d))
                 Next
             Next
@@ -1275,10 +1275,10 @@ Public Class TranslationProject
                 Next
             End If
 
-            FileGet(FileN, HeadSucc)
-            If HeadSucc > 0 Then
-                ReDim PStr(HeadSucc - 1)
-                For i = 0 To HeadSucc - 1
+            FileGet(FileN, StrCount)
+            If StrCount > 0 Then
+                ReDim PStr(StrCount - 1)
+                For i = 0 To StrCount - 1
                     FileGet(FileN, CS)
                     ReDim tmpByteStr(CS * 2 - 1)
                     For d = 0 To (CS * 2 - 1)
@@ -1289,10 +1289,10 @@ Public Class TranslationProject
             End If
 
 
-            FileGet(FileN, HeadSucc)
-            If HeadSucc > 0 Then
-                ReDim PStrTrans(HeadSucc - 1)
-                For i = 0 To HeadSucc - 1
+            FileGet(FileN, StrCount)
+            If StrCount > 0 Then
+                ReDim PStrTrans(StrCount - 1)
+                For i = 0 To StrCount - 1
                     FileGet(FileN, CS)
                     ReDim tmpByteStr(CS * 2 - 1)
                     For d = 0 To (CS * 2 - 1)
