@@ -1,8 +1,8 @@
 Public Class frmPrjNew
-    Private Sub frmNewPrj_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmPrjNew_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         frmMain.Show()
     End Sub
-    Private Sub frmNewPrj_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmPrjNew_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         cmbCodeNew.Enabled = False
         cmbLangNew.Enabled = True
         btnCreateNew.Enabled = False
@@ -19,25 +19,25 @@ Public Class frmPrjNew
         If opnFileNew.ShowDialog = DialogResult.OK Then
             frmMain.Project.PPath = opnFileNew.FileName
             If frmMain.Project.PPath <> "" Then
-                ' Scans back for the last "\"; ammm1 ends at its index, or -1 if there is none.
-                ' For "C:\a\b.exe", ammm1 = 4, so PFileName is "b.exe" and PPath is "C:\a\".
-                Dim ammm1 As Integer = frmMain.Project.PPath.Length - 1
-                While ammm1 >= 0
-                    If frmMain.Project.PPath(ammm1) = IO.Path.DirectorySeparatorChar Then
+                ' Scans back for the last "\"; SepIndex ends at its index, or -1 if there is none.
+                ' For "C:\a\b.exe", SepIndex = 4, so PFileName is "b.exe" and PPath is "C:\a\".
+                Dim SepIndex As Integer = frmMain.Project.PPath.Length - 1
+                While SepIndex >= 0
+                    If frmMain.Project.PPath(SepIndex) = IO.Path.DirectorySeparatorChar Then
                         Exit While
                     End If
-                    ammm1 -= 1
+                    SepIndex -= 1
                 End While
                 frmMain.Project.PFileName = ""
-                For i = ammm1 + 1 To frmMain.Project.PPath.Length - 1
+                For i = SepIndex + 1 To frmMain.Project.PPath.Length - 1
                     frmMain.Project.PFileName &= frmMain.Project.PPath(i)
                 Next i
-                Dim str1 As String = ""
-                For i = 0 To ammm1
-                    str1 &= frmMain.Project.PPath(i)
+                Dim Folder As String = ""
+                For i = 0 To SepIndex
+                    Folder &= frmMain.Project.PPath(i)
                 Next i
                 ' PPath keeps its trailing "\", so appending PFileName rebuilds the full path.
-                frmMain.Project.PPath = str1
+                frmMain.Project.PPath = Folder
                 txtObzorNew.Text = frmMain.Project.PPath & frmMain.Project.PFileName
                 btnCreateNew.Enabled = txtPrjNew.Text <> ""
             End If
