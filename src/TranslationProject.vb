@@ -60,7 +60,6 @@ Public Class TranslationProject
     Public PAll() As Byte 'Весь файл
     Public EncodingU As New System.Text.UnicodeEncoding
     Public EncodingA As New System.Text.ASCIIEncoding
-    Public tmp As String
 
     ''' <summary>
     ''' Turns a hex string into col bytes, least significant first, as stored in the file. An
@@ -139,7 +138,6 @@ Public Class TranslationProject
         Dim i, d As Integer
         Dim tmp As Long
         d = addr.Length - 1
-        i = 0
         Dim n As Long = 0
         addr = addr.ToUpper
         For i = 0 To d
@@ -263,8 +261,6 @@ Public Class TranslationProject
         Dim i, Pozstr As Integer
         Dim SecName As String
         SecName = PNameSecFrom.ToUpper
-        i = 0
-        Pozstr = 0
         Pozstr = FindStrPos(SecName, PNPe)
         If Pozstr = -1 Then
             MsgBox("Не найдена секция, содержащая строки для перевода." & vbNewLine & "Выберите другой файл.")
@@ -285,7 +281,6 @@ Public Class TranslationProject
         Dim i, Pozstr As Integer
         Dim SecName As String
         SecName = PNameSecTo.ToUpper
-        i = 0
         Pozstr = FindStrPos(SecName, PNPe)
         PNSecTo = Pozstr
         If Pozstr >= 0 Then
@@ -370,7 +365,6 @@ Public Class TranslationProject
 
     Private Sub GetPSecLast() 'Получаем информацию последней секции образа
         Dim i, j, p As Integer
-        i = 0
         j = HexToDec(PCountSec) - 1
         ' The section table is taken to start at the first '.' byte at or after PNPe + 200, so the
         ' first section name must begin with a dot. Headers are 40 bytes, so the last one starts
@@ -460,7 +454,7 @@ Public Class TranslationProject
         PAll(PNCountSec) = CByte(Countsec)
         For i = 0 To Sec.Length - 1
             ' Whatever bytes followed the last header are overwritten.
-            PAll(i + PNSecTo) = CByte(Sec(i))
+            PAll(i + PNSecTo) = Sec(i)
         Next
 
     End Sub
@@ -608,7 +602,7 @@ Public Class TranslationProject
             d = d - 1
         End While
         Dim tmpName(), tmpByteStr() As Byte
-        Dim tmps, pl, pl2 As String
+        Dim tmps As String
         Dim tmpverproject() As Byte
 
         tmps = ""
@@ -619,17 +613,6 @@ Public Class TranslationProject
         PAll = Nothing
         PRefer = Nothing
         FileN = FreeFile()
-
-        Select Case PLang
-            Case 0 : pl = "ch"
-            Case 1 : pl = "en"
-            Case 2 : pl = "ru"
-        End Select
-        Select Case PLang2
-            Case 0 : pl2 = "ch"
-            Case 1 : pl2 = "en"
-            Case 2 : pl2 = "ru"
-        End Select
 
         FileOpen(FileN, path, OpenMode.Binary, OpenAccess.Read)
         Try
@@ -932,7 +915,7 @@ Public Class TranslationProject
             Do
                 ' Keeps only candidates whose start is a pointer target. The loop runs over
                 ' PStrtmp, so an extra provisional PAddrtmp entry is ignored.
-                If IsRefer(CLng(HexToDec(PAddrtmp(n)))) Then
+                If IsRefer(HexToDec(PAddrtmp(n))) Then
                     ReDim Preserve PAddr(Count)
                     ReDim Preserve PStr(Count)
                     PAddr(Count) = PAddrtmp(n)
@@ -1336,8 +1319,6 @@ Public Class TranslationProject
         g = fs + 20 + (40 * i)
         zf = CLng(PAll(g)) + CLng(PAll(g + 1)) * 256 + CLng(PAll(g + 2)) * 256 * 256 + CLng(PAll(g + 3)) * 256 * 256 * 256
         z = z - zf
-        g = fs + 20
-        zf = CLng(PAll(g)) + CLng(PAll(g + 1)) * 256 + CLng(PAll(g + 2)) * 256 * 256 + CLng(PAll(g + 3)) * 256 * 256 * 256
         z = z + HexToDec(PImageBase)
         Return z
     End Function

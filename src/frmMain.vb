@@ -276,7 +276,6 @@ Public Class frmMain
         Dim sStr As String
         Dim sAddr As Long
         Dim I As Integer
-        Dim IBl As Integer
         Dim LenBefore As Integer
         Dim cliter As Char
 
