@@ -985,10 +985,10 @@ Public Class TranslationProject
     ''' </summary>
     Private Function IsSpec(ByVal Ch As Char) As Boolean 'Проверяем специальные cимволы
         Dim BufferFrom() As Byte
-        Dim HBI As Integer
+        Dim CodeUnit As Integer
         BufferFrom = EncodingU.GetBytes(Ch)
-        HBI = BufferFrom(0) + BufferFrom(1) * 256
-        If (HBI = 13) Or (HBI = 10) Then Return True Else Return False
+        CodeUnit = BufferFrom(0) + BufferFrom(1) * 256
+        If (CodeUnit = 13) Or (CodeUnit = 10) Then Return True Else Return False
     End Function
 
     ''' <summary>
@@ -996,10 +996,10 @@ Public Class TranslationProject
     ''' </summary>
     Private Function IsEng(ByVal Ch As Char) As Boolean 'Проверяем английские cимволы
         Dim BufferFrom() As Byte
-        Dim HBI As Integer
+        Dim CodeUnit As Integer
         BufferFrom = EncodingU.GetBytes(Ch)
-        HBI = BufferFrom(0) + BufferFrom(1) * 256
-        If (HBI > 64) And (HBI < 127) Then Return True Else Return False
+        CodeUnit = BufferFrom(0) + BufferFrom(1) * 256
+        If (CodeUnit > 64) And (CodeUnit < 127) Then Return True Else Return False
     End Function
 
     ''' <summary>
@@ -1007,10 +1007,10 @@ Public Class TranslationProject
     ''' </summary>
     Private Function IsChina(ByVal Ch As Char) As Boolean 'Проверяем Китайские cимволы
         Dim BufferFrom() As Byte
-        Dim HBI As Integer
+        Dim CodeUnit As Integer
         BufferFrom = EncodingU.GetBytes(Ch)
-        HBI = BufferFrom(0) + BufferFrom(1) * 256
-        If ((HBI > 19967) And (HBI < 40870)) Or ((HBI > 63743) And (HBI < 64046)) Then Return True Else Return False
+        CodeUnit = BufferFrom(0) + BufferFrom(1) * 256
+        If ((CodeUnit > 19967) And (CodeUnit < 40870)) Or ((CodeUnit > 63743) And (CodeUnit < 64046)) Then Return True Else Return False
     End Function
 
     ''' <summary>
@@ -1018,18 +1018,18 @@ Public Class TranslationProject
     ''' </summary>
     Private Function IsRus(ByVal Ch As Char) As Boolean 'Проверяем русские cимволы
         Dim BufferFrom() As Byte
-        Dim HBI As Integer
+        Dim CodeUnit As Integer
         BufferFrom = EncodingU.GetBytes(Ch)
-        HBI = BufferFrom(0) + BufferFrom(1) * 256
-        If (HBI = 1025) Or ((HBI > 1039) And (HBI < 1274)) Then Return True Else Return False
+        CodeUnit = BufferFrom(0) + BufferFrom(1) * 256
+        If (CodeUnit = 1025) Or ((CodeUnit > 1039) And (CodeUnit < 1274)) Then Return True Else Return False
     End Function
 
     Private Function IsDigit(ByVal Ch As Char) As Boolean 'Проверяем цифры
         Dim BufferFrom() As Byte
-        Dim HBI As Integer
+        Dim CodeUnit As Integer
         BufferFrom = EncodingU.GetBytes(Ch)
-        HBI = BufferFrom(0) + BufferFrom(1) * 256
-        If (HBI > 47) And (HBI < 58) Then Return True Else Return False
+        CodeUnit = BufferFrom(0) + BufferFrom(1) * 256
+        If (CodeUnit > 47) And (CodeUnit < 58) Then Return True Else Return False
     End Function
 
     ''' <summary>
@@ -1037,10 +1037,10 @@ Public Class TranslationProject
     ''' </summary>
     Private Function IsFix(ByVal Ch As Char) As Boolean 'Проверяем fixstr
         Dim BufferFrom() As Byte
-        Dim HBI As Integer
+        Dim CodeUnit As Integer
         BufferFrom = EncodingU.GetBytes(Ch)
-        HBI = BufferFrom(0) + BufferFrom(1) * 256
-        If (HBI > 65280) And (HBI < 65519) Then Return True Else Return False
+        CodeUnit = BufferFrom(0) + BufferFrom(1) * 256
+        If (CodeUnit > 65280) And (CodeUnit < 65519) Then Return True Else Return False
     End Function
 
     ''' <summary>
@@ -1049,10 +1049,10 @@ Public Class TranslationProject
     ''' </summary>
     Private Function IsZnak(ByVal Ch As Char) As Boolean 'Проверяем znak
         Dim BufferFrom() As Byte
-        Dim HBI As Integer
+        Dim CodeUnit As Integer
         BufferFrom = EncodingU.GetBytes(Ch)
-        HBI = BufferFrom(0) + BufferFrom(1) * 256
-        If ((HBI > 31) And (HBI < 48)) Or ((HBI > 57) And (HBI < 65)) Then Return True Else Return False
+        CodeUnit = BufferFrom(0) + BufferFrom(1) * 256
+        If ((CodeUnit > 31) And (CodeUnit < 48)) Or ((CodeUnit > 57) And (CodeUnit < 65)) Then Return True Else Return False
     End Function
 
     ''' <summary>
@@ -1060,10 +1060,10 @@ Public Class TranslationProject
     ''' </summary>
     Private Function IsDingbatZnak(ByVal Ch As Char) As Boolean 'Проверяем dingbatZnak
         Dim BufferFrom() As Byte
-        Dim HBI As Integer
+        Dim CodeUnit As Integer
         BufferFrom = EncodingU.GetBytes(Ch)
-        HBI = BufferFrom(0) + BufferFrom(1) * 256
-        If (HBI > 9631) And (HBI < 12353) Then Return True Else Return False
+        CodeUnit = BufferFrom(0) + BufferFrom(1) * 256
+        If (CodeUnit > 9631) And (CodeUnit < 12353) Then Return True Else Return False
     End Function
 
     ''' <summary>
