@@ -298,9 +298,9 @@ Public Class TranslationProject
     ''' </summary>
     Private Sub GetPNPe() 'Получаем начало заголовка PE
         Dim i As Integer
-        Dim SecName As String
-        SecName = Chr(80) + Chr(69) + Chr(0) + Chr(0)
-        i = FindStrPos(SecName, 0)
+        Dim Signature As String
+        Signature = "PE" + Chr(0) + Chr(0)
+        i = FindStrPos(Signature, 0)
         If i >= 0 Then PNPe = i
     End Sub
 
@@ -414,14 +414,11 @@ Public Class TranslationProject
         End If
 
         ' The first eight bytes are the name. GetPSecTo finds this header again by searching for
-        ' PNameSecTo, ignoring case, so the two must agree.
+        ' PNameSecTo, ignoring case.
         ReDim Sec(39)
-        Sec(0) = CByte(46)
-        Sec(1) = CByte(116)
-        Sec(2) = CByte(114)
-        Sec(3) = CByte(115)
+        EncodingA.GetBytes(PNameSecTo).CopyTo(Sec, 0)
         For i = 0 To 7
-            Sec(4 + i) = CByte(0)
+            Sec(4 + i) = 0
         Next
 
         Buf = FormatHex(DecToHex(NewVirtAddr), 4)
@@ -430,7 +427,7 @@ Public Class TranslationProject
         Next
 
         For i = 0 To 3
-            Sec(16 + i) = CByte(0)
+            Sec(16 + i) = 0
         Next
 
         Buf = FormatHex(DecToHex(NewRawPtr), 4)
@@ -440,14 +437,14 @@ Public Class TranslationProject
 
 
         For i = 0 To 11
-            Sec(24 + i) = CByte(0)
+            Sec(24 + i) = 0
         Next
 
         ' Characteristics dword, stored little-endian.
-        Sec(36) = CByte(64)
-        Sec(37) = CByte(0)
-        Sec(38) = CByte(0)
-        Sec(39) = CByte(64)
+        Sec(36) = 64
+        Sec(37) = 0
+        Sec(38) = 0
+        Sec(39) = 64
 
         Countsec = Countsec + 1
         ' Only the low byte of the count is stored, and CByte throws once the count passes 255.
@@ -1114,7 +1111,7 @@ Public Class TranslationProject
         newexe = PAll
         ReDim Preserve newexe(RawTo + RawSize - 1)
         For i = 0 To RawSize - 1 'добавляем пустые байты для открытия файла
-            newexe(RawTo + i) = CByte(0)
+            newexe(RawTo + i) = 0
         Next
         Dim BufferStr() As Byte
         Dim AddrW, NewAddr As Integer
